@@ -120,7 +120,8 @@ Public Class WorkManager
 
                             Dim workingPolygon As Point3D = BspBrush.FindPolygonXYZ(currentLine)
                             Dim originalXYZ As Point3D = workingPolygon
-                            workingPolygon.Repair()
+                            ' Normal and TextureU/V are direction vectors, so only points are snapped.
+                            If sPolygonInstruction = "Origin" Or sPolygonInstruction = "Vertex" Then workingPolygon.Repair()
 
                             If Not workingPolygon.Equals(originalXYZ) Then
                                 'process a result string

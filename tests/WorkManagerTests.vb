@@ -63,6 +63,7 @@ Begin Actor Class=Brush Name=Brush0
     Begin PolyList
         Begin Polygon
             Origin   +00016.000000,+00016.000000,-00016.020000
+            Normal   +00000.099504,+00000.000000,+00000.995037
             Pan      U=0 V=0
         End Polygon
     End PolyList
@@ -81,6 +82,9 @@ End Map", True, True, False, False)
         Assert.Contains("Brush0 was off-grid. It had PrePivot coordinates", log)
         Assert.Contains("            Origin   +00016.000000,+00016.000000,-00016.000000" & Environment.NewLine, output)
         Assert.Contains("Brush0 was off-grid. It had Polygon:Origin coordinates", log)
+        ' A sloped face's normal is a direction, not a point, and stays as it was.
+        Assert.Contains("            Normal   +00000.099504,+00000.000000,+00000.995037" & Environment.NewLine, output)
+        Assert.DoesNotContain("Polygon:Normal", log)
         Assert.Contains("            Pan      U=0 V=0" & Environment.NewLine & "        End Polygon" & Environment.NewLine, output)
         Assert.Contains("Location=(X=64.050000,Y=32.000000,Z=0.000000)", output)
         Assert.DoesNotContain("Mover0", log)
