@@ -209,8 +209,9 @@ Public Class WorkManager
                 currentLine = currentStringReader.ReadLine
             Loop
         Catch ex As Exception 'usually triggered by encountering non-BSP objects while correcting offground/offgrid
-            ' The new exception's message is the text of the actor being parsed.
-            Throw New Exception(currentActor.Text)
+            ' The new exception's message is the text of the actor being parsed, or the original
+            ' message before the first actor; the original stays as the inner exception.
+            Throw New Exception(If(currentActor Is Nothing, ex.Message, currentActor.Text), ex)
         Finally
             currentStringReader.Close()
         End Try
