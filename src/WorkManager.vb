@@ -64,32 +64,32 @@ Public Class WorkManager
                     ' Skipping the append removes the metadata line from the output entirely.
                     Continue Do
                 ElseIf currentLine.Trim.StartsWith("Location=") Then
-                    Dim originalXYZ As Point3D = Actor.FindXYZ(currentLine)
+                    Dim workingXYZ As Point3D = Actor.FindXYZ(currentLine)
 
                     ' Shifts every axis by -32 before any snapping. For example, X=96 becomes 64.
                     If m_WorkParams.FixOffset Then
-                        originalXYZ.x = originalXYZ.x - 32.0
-                        originalXYZ.y = originalXYZ.y - 32.0
-                        originalXYZ.z = originalXYZ.z - 32.0
+                        workingXYZ.x = workingXYZ.x - 32.0
+                        workingXYZ.y = workingXYZ.y - 32.0
+                        workingXYZ.z = workingXYZ.z - 32.0
                     End If
 
-                    ' workingXYZ holds the shifted but unsnapped value, so the off-grid report
+                    ' originalXYZ holds the shifted but unsnapped value, so the off-grid report
                     ' shows coordinates after the offset.
-                    Dim workingXYZ As Point3D = originalXYZ
+                    Dim originalXYZ As Point3D = workingXYZ
                     currentActor.HasLocation = True 'actor HasLocation
 
                     ' An exact type match, so Mover subclasses keep their Location unsnapped.
                     If m_WorkParams.FixOffGrid And currentActor.GetType = GetType(BspBrush) Then
-                        originalXYZ.Repair()
-                        If Not originalXYZ.Equals(workingXYZ) Then
-                            m_sbResultString.AppendLine(currentActor.Name & " was off-grid. It had location coordinates X=" & workingXYZ.x.ToString & ", Y=" & workingXYZ.y.ToString & " and Z=" & workingXYZ.z.ToString & ". This has been fixed.")
+                        workingXYZ.Repair()
+                        If Not workingXYZ.Equals(originalXYZ) Then
+                            m_sbResultString.AppendLine(currentActor.Name & " was off-grid. It had location coordinates X=" & originalXYZ.x.ToString & ", Y=" & originalXYZ.y.ToString & " and Z=" & originalXYZ.z.ToString & ". This has been fixed.")
                             currentActor.Corrupt = True
                         End If
                     End If
 
                     ' The line is always rewritten with a four-space indent and F6 en-US format,
                     ' even when unchanged. For example, 64 becomes 64.000000.
-                    currentLine = String.Format("    Location=(X={0},Y={1},Z={2})", originalXYZ.x.ToString("F6", New System.Globalization.CultureInfo("en-US")), originalXYZ.y.ToString("F6", New System.Globalization.CultureInfo("en-US")), originalXYZ.z.ToString("F6", New System.Globalization.CultureInfo("en-US")))
+                    currentLine = String.Format("    Location=(X={0},Y={1},Z={2})", workingXYZ.x.ToString("F6", New System.Globalization.CultureInfo("en-US")), workingXYZ.y.ToString("F6", New System.Globalization.CultureInfo("en-US")), workingXYZ.z.ToString("F6", New System.Globalization.CultureInfo("en-US")))
                 ElseIf currentLine.Trim.StartsWith("Begin PolyList") Then
                     ' Recorded so that AddToList can prefer the duplicate brush that carries
                     ' geometry.
