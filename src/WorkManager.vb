@@ -155,8 +155,7 @@ Public Class WorkManager
                 ElseIf currentLine.Trim.StartsWith("PostScale=") And m_WorkParams.FindNonTransformed Then
                     If TypeOf currentActor Is BspBrush Then
                         'process scaling information
-                        Dim LtsScaled As Boolean = BspBrush.CheckForScaling(currentLine)
-                        If LtsScaled Then
+                        If BspBrush.CheckForScaling(currentLine) Then
                             ' Only reported. The PostScale line passes through unchanged.
                             m_sbResultString.AppendLine(currentActor.Name & " is not transformed permanently! This has not been fixed in the output text, so fix it yourself.")
                             currentActor.Corrupt = True
