@@ -169,18 +169,18 @@ Public Class WorkManager
                 ElseIf currentLine.Trim.StartsWith("PrePivot=") And m_WorkParams.FixOffGrid Then
                     If TypeOf currentActor Is BspBrush Then
                         ' PrePivot is snapped but never shifted by the -32 offset.
-                        Dim PriorLoc As Point3D = Actor.FindXYZ(currentLine)
-                        Dim OrigLoc As Point3D = PriorLoc
-                        PriorLoc.Repair()
+                        Dim PrePivotLoc As Point3D = Actor.FindXYZ(currentLine)
+                        Dim OrigLoc As Point3D = PrePivotLoc
+                        PrePivotLoc.Repair()
 
-                        If Not PriorLoc.Equals(OrigLoc) Then
+                        If Not PrePivotLoc.Equals(OrigLoc) Then
                             'process a result string for logbox
                             m_sbResultString.AppendLine(currentActor.Name & " was off-grid. It had PrePivot coordinates X=" & OrigLoc.x.ToString & ", Y=" & OrigLoc.y.ToString & " and Z=" & OrigLoc.z.ToString & ". This has been fixed.")
                             currentActor.Corrupt = True
                         End If
 
                         'write correct Prepivot
-                        currentLine = String.Format("    PrePivot=(X={0},Y={1},Z={2})", PriorLoc.x.ToString("F6", New System.Globalization.CultureInfo("en-US")), PriorLoc.y.ToString("F6", New System.Globalization.CultureInfo("en-US")), PriorLoc.z.ToString("F6", New System.Globalization.CultureInfo("en-US")))
+                        currentLine = String.Format("    PrePivot=(X={0},Y={1},Z={2})", PrePivotLoc.x.ToString("F6", New System.Globalization.CultureInfo("en-US")), PrePivotLoc.y.ToString("F6", New System.Globalization.CultureInfo("en-US")), PrePivotLoc.z.ToString("F6", New System.Globalization.CultureInfo("en-US")))
                     Else
                         Throw New BrushPropertyOnGenericActorException("Woah! We have PrePivot on a regular generic actor. Report this to Pelrodex for fixing. " & _
                         Environment.NewLine & " Actor Text is as follows: " & Environment.NewLine & currentActor.Text)
