@@ -20,9 +20,9 @@ Public Class BspBrush
         currentline = currentline.Substring(currentline.IndexOf(" ")).Trim
         Dim splitText() As String = currentline.Split(","c)
         Dim result As Point3D
-        result.x = Double.Parse(splitText(0).ToString, System.Globalization.CultureInfo.InvariantCulture)
-        result.y = Double.Parse(splitText(1).ToString, System.Globalization.CultureInfo.InvariantCulture)
-        result.z = Double.Parse(splitText(2).ToString, System.Globalization.CultureInfo.InvariantCulture)
+        result.x = Double.Parse(splitText(0), System.Globalization.CultureInfo.InvariantCulture)
+        result.y = Double.Parse(splitText(1), System.Globalization.CultureInfo.InvariantCulture)
+        result.z = Double.Parse(splitText(2), System.Globalization.CultureInfo.InvariantCulture)
         Return result
     End Function
 
